@@ -408,7 +408,7 @@ Partial Public Class F_Convert
             myCollection.Add(numS5.Value)
             myCollection.Add(numS6.Value)
             myCollection = Nothing
-            My.Settings.dbPath = lblPuth.Text
+            My.Settings.dbPath = pathDB
             My.Settings.Save()
 
         End If
@@ -491,7 +491,7 @@ Partial Public Class F_Convert
             myCollection = Nothing
         End If
         If TabControl1.SelectedIndex = tabDictionary.TabIndex Then dbManager.OpenTable("koef", pathDB, "SELECT * FROM koef", grdKoef)
-        If TabControl1.SelectedIndex = tabZnak.TabIndex Then dbManager.OpenTable("znak", pathDB, "SELECT * FROM znak", grdZnak)
+        If TabControl1.SelectedTab Is tabZnak Then dbManager.OpenTable("znak", pathDB, "SELECT * FROM znak", grdZnak)
     End Sub
     ''' <summary>
     ''' The millimetres are scaled by the screen DPI and rounded by CInt. At 96 DPI, 25.4 mm gives
@@ -507,22 +507,23 @@ Partial Public Class F_Convert
         Return pixels
     End Function
     ''' <summary>
-    ''' grdSample must already have at least six columns.
+    ''' grdSample must already have at least six columns. A width below the column's minimum is
+    ''' raised to it, as .NET does; Mono throws instead.
     ''' </summary>
     Private Sub FormatTableSet()
         With grdSample
             .Columns(0).HeaderText = txtS1.Text
-            .Columns(0).Width = MmToPx(numS1.Value)
+            .Columns(0).Width = Math.Max(.Columns(0).MinimumWidth, MmToPx(numS1.Value))
             .Columns(1).HeaderText = txtS2.Text
-            .Columns(1).Width = MmToPx(numS2.Value)
+            .Columns(1).Width = Math.Max(.Columns(1).MinimumWidth, MmToPx(numS2.Value))
             .Columns(2).HeaderText = txtS3.Text
-            .Columns(2).Width = MmToPx(numS3.Value)
+            .Columns(2).Width = Math.Max(.Columns(2).MinimumWidth, MmToPx(numS3.Value))
             .Columns(3).HeaderText = txtS4.Text
-            .Columns(3).Width = MmToPx(numS4.Value)
+            .Columns(3).Width = Math.Max(.Columns(3).MinimumWidth, MmToPx(numS4.Value))
             .Columns(4).HeaderText = txtS5.Text
-            .Columns(4).Width = MmToPx(numS5.Value)
+            .Columns(4).Width = Math.Max(.Columns(4).MinimumWidth, MmToPx(numS5.Value))
             .Columns(5).HeaderText = txtS6.Text
-            .Columns(5).Width = MmToPx(numS6.Value)
+            .Columns(5).Width = Math.Max(.Columns(5).MinimumWidth, MmToPx(numS6.Value))
             .Rows.Add()
             .Rows.Add()
         End With

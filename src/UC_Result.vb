@@ -600,7 +600,6 @@ Public Class UC_Result
     End Sub
 
     Private Sub grdVOR_SelectionChanged(sender As Object, e As EventArgs) Handles grdVOR.SelectionChanged
-        txtLot.Text = grdVOR.SelectedRows.Count
 
         If grdVOR.SelectedRows.Count > 1 Then
 
