@@ -21,7 +21,9 @@ Partial Public Class F_Convert
         ' for all of them.
         mainPuth = System.IO.Path.GetDirectoryName(nm(0))
         ' Removes pages from the end so the remaining indices stay valid; page 0 is kept because
-        ' SortTab reads its caption.
+        ' SortTab reads its caption. Focus first leaves the pages: Mono fails when the focused grid's
+        ' page is removed.
+        tabResult.Focus()
         For i = (tabResult.TabCount - 1) To 1 Step -1
             tabResult.TabPages.RemoveAt(i)
         Next

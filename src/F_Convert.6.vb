@@ -297,7 +297,9 @@ Partial Public Class F_Convert
             End If
         Next
 
-        ' Очищаем TabControl и добавляем вкладки в новом порядке
+        ' Очищаем TabControl и добавляем вкладки в новом порядке. Фокус сначала уходит со страниц:
+        ' Mono падает, когда удаляется страница с гридом в фокусе.
+        tabResult.Focus()
         tabResult.TabPages.Clear()
         ' The control is cleared and rebuilt from the list, so the resulting tab order is exactly
         ' the order of sortedTabs.

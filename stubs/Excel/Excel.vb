@@ -74,8 +74,8 @@ Public Class Sheets
     ''' </summary>
     Public Function Add(Optional Before As Object = Nothing, Optional After As Object = Nothing) As Object
         Dim position As Integer = 1
-        If Before IsNot Nothing Then position = Before.Sheet.Position
-        If After IsNot Nothing Then position = After.Sheet.Position + 1
+        If Before IsNot Nothing Then position = CType(Before, Worksheet).Sheet.Position
+        If After IsNot Nothing Then position = CType(After, Worksheet).Sheet.Position + 1
         Dim n As Integer = book.Worksheets.Count + 1
         Do While book.Worksheets.Contains("Лист" & n)
             n += 1
@@ -129,7 +129,7 @@ Public Class VPageBreaks
 
     ''' <summary>Разрыв страницы перед первым столбцом диапазона.</summary>
     Public Function Add(Before As Range) As Object
-        owner.Sheet.PageSetup.AddVerticalPageBreak(Before.Cells_.RangeAddress.FirstAddress.ColumnNumber - 1)
+        owner.Sheet.PageSetup.AddVerticalPageBreak(Before.Target.RangeAddress.FirstAddress.ColumnNumber - 1)
         Return Nothing
     End Function
 End Class
@@ -168,10 +168,10 @@ Public Class PageSetup
 End Class
 
 Public Class Range
-    Friend ReadOnly Cells_ As IXLRange
+    Friend ReadOnly Target As IXLRange
 
     Friend Sub New(range As IXLRange)
-        Cells_ = range
+        Target = range
     End Sub
 
     Public ReadOnly Property Cells As Range
@@ -180,12 +180,20 @@ Public Class Range
         End Get
     End Property
 
+    ''' <summary>Стиль диапазона; у целых столбцов ("A:A") - стиль столбцов, а не миллиона ячеек.</summary>
+    Friend ReadOnly Property Style As IXLStyle
+        Get
+            If Target.IsEntireColumn() Then Return Target.Worksheet.Columns(Target.RangeAddress.FirstAddress.ColumnNumber, Target.RangeAddress.LastAddress.ColumnNumber).Style
+            Return Target.Style
+        End Get
+    End Property
+
     ''' <summary>
     ''' Читается значение первой ячейки: число, текст, логическое, дата или Nothing для пустой.
     ''' </summary>
     Public Property Value As Object
         Get
-            Dim v As XLCellValue = Cells_.FirstCell().Value
+            Dim v As XLCellValue = Target.FirstCell().Value
             Select Case v.Type
                 Case XLDataType.Blank : Return Nothing
                 Case XLDataType.Number : Return v.GetNumber()
@@ -195,56 +203,56 @@ Public Class Range
             End Select
         End Get
         Set(value As Object)
-            Cells_.Value = If(IsDBNull(value), Blank.Value, XLCellValue.FromObject(value))
+            Target.Value = If(IsDBNull(value), Blank.Value, XLCellValue.FromObject(value))
         End Set
     End Property
 
     Public WriteOnly Property Formula As Object
         Set(value As Object)
-            Cells_.FormulaA1 = CStr(value)
+            Target.FormulaA1 = CStr(value)
         End Set
     End Property
 
     ''' <summary>Ширина в символах, как в Excel.</summary>
     Public WriteOnly Property ColumnWidth As Double
         Set(value As Double)
-            Cells_.Worksheet.Columns(Cells_.RangeAddress.FirstAddress.ColumnNumber, Cells_.RangeAddress.LastAddress.ColumnNumber).Width = value
+            Target.Worksheet.Columns(Target.RangeAddress.FirstAddress.ColumnNumber, Target.RangeAddress.LastAddress.ColumnNumber).Width = value
         End Set
     End Property
 
     Public WriteOnly Property RowHeight As Double
         Set(value As Double)
-            Cells_.Worksheet.Rows(Cells_.RangeAddress.FirstAddress.RowNumber, Cells_.RangeAddress.LastAddress.RowNumber).Height = value
+            Target.Worksheet.Rows(Target.RangeAddress.FirstAddress.RowNumber, Target.RangeAddress.LastAddress.RowNumber).Height = value
         End Set
     End Property
 
     Public WriteOnly Property NumberFormat As String
         Set(value As String)
-            Cells_.Style.NumberFormat.Format = value
+            Style.NumberFormat.Format = value
         End Set
     End Property
 
     ''' <summary>-4108 - xlCenter, остальное - выравнивание по умолчанию.</summary>
     Public WriteOnly Property HorizontalAlignment As Integer
         Set(value As Integer)
-            Cells_.Style.Alignment.Horizontal = If(value = -4108, XLAlignmentHorizontalValues.Center, XLAlignmentHorizontalValues.General)
+            Style.Alignment.Horizontal = If(value = -4108, XLAlignmentHorizontalValues.Center, XLAlignmentHorizontalValues.General)
         End Set
     End Property
 
     Public WriteOnly Property VerticalAlignment As Integer
         Set(value As Integer)
-            Cells_.Style.Alignment.Vertical = If(value = -4108, XLAlignmentVerticalValues.Center, XLAlignmentVerticalValues.Bottom)
+            Style.Alignment.Vertical = If(value = -4108, XLAlignmentVerticalValues.Center, XLAlignmentVerticalValues.Bottom)
         End Set
     End Property
 
     Public WriteOnly Property WrapText As Boolean
         Set(value As Boolean)
-            Cells_.Style.Alignment.WrapText = value
+            Style.Alignment.WrapText = value
         End Set
     End Property
 
     Public Sub Merge()
-        Cells_.Merge()
+        Target.Merge()
     End Sub
 
     Public ReadOnly Property Font As New Font(Me)
@@ -257,7 +265,7 @@ Public Class Range
     End Property
 
     Public Function BorderAround(Optional LineStyle As Object = Nothing, Optional Weight As XlBorderWeight = XlBorderWeight.xlThin) As Object
-        Cells_.Style.Border.OutsideBorder = BorderStyle(Weight)
+        Style.Border.OutsideBorder = BorderStyle(Weight)
         Return Nothing
     End Function
 
@@ -293,25 +301,25 @@ Public Class Font
 
     Public WriteOnly Property Bold As Boolean
         Set(value As Boolean)
-            owner.Cells_.Style.Font.Bold = value
+            owner.Style.Font.Bold = value
         End Set
     End Property
 
     Public WriteOnly Property Italic As Boolean
         Set(value As Boolean)
-            owner.Cells_.Style.Font.Italic = value
+            owner.Style.Font.Italic = value
         End Set
     End Property
 
     Public WriteOnly Property Name As String
         Set(value As String)
-            owner.Cells_.Style.Font.FontName = value
+            owner.Style.Font.FontName = value
         End Set
     End Property
 
     Public WriteOnly Property Size As Double
         Set(value As Double)
-            owner.Cells_.Style.Font.FontSize = value
+            owner.Style.Font.FontSize = value
         End Set
     End Property
 End Class
@@ -325,7 +333,7 @@ Public Class Interior
 
     Public WriteOnly Property Color As Object
         Set(value As Object)
-            owner.Cells_.Style.Fill.BackgroundColor = Range.ToXLColor(value)
+            owner.Style.Fill.BackgroundColor = Range.ToXLColor(value)
         End Set
     End Property
 End Class
@@ -340,19 +348,19 @@ Public Class Border
 
     Public WriteOnly Property LineStyle As XlLineStyle
         Set(value As XlLineStyle)
-            owner.Cells_.Style.Border.BottomBorder = XLBorderStyleValues.Thin
+            owner.Style.Border.BottomBorder = XLBorderStyleValues.Thin
         End Set
     End Property
 
     Public WriteOnly Property Weight As XlBorderWeight
         Set(value As XlBorderWeight)
-            owner.Cells_.Style.Border.BottomBorder = Range.BorderStyle(value)
+            owner.Style.Border.BottomBorder = Range.BorderStyle(value)
         End Set
     End Property
 
     Public WriteOnly Property Color As Object
         Set(value As Object)
-            owner.Cells_.Style.Border.BottomBorderColor = Range.ToXLColor(value)
+            owner.Style.Border.BottomBorderColor = Range.ToXLColor(value)
         End Set
     End Property
 End Class

@@ -1,3 +1,4 @@
+<Collection("Ui")>
 Public Class DictionaryTests
     ''' <summary>Вкладка открывается пользователем: таблица словаря перечитывается из базы.</summary>
     Private Sub OpenTab(tab As TabPage)

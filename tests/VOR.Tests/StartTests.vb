@@ -1,3 +1,4 @@
+<Collection("Ui")>
 Public Class StartTests
     Private ReadOnly programFolder As String = AppDomain.CurrentDomain.BaseDirectory
     Private ReadOnly helpPage As String = Path.Combine(programFolder, "News", "EncOrg.html")

@@ -3,6 +3,27 @@ Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
+''' <summary>Все тесты - одна коллекция: после последнего поток окон закрывается.</summary>
+<CollectionDefinition("Ui")>
+Public Class UiCollection
+    Implements ICollectionFixture(Of UiSession)
+End Class
+
+Public Class UiSession
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Run(Sub()
+                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                       f.Close()
+                   Next
+                   GC.Collect()
+                   GC.WaitForPendingFinalizers()
+                   Application.ExitThread()
+               End Sub)
+    End Sub
+End Class
+
 ''' <summary>
 ''' Код тестов выполняется в одном потоке окон, где живёт My.Forms.F_Convert (умолчательные
 ''' экземпляры форм у VB свои в каждом потоке). Таймер этого потока отвечает на окна сообщений и
