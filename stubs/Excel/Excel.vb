@@ -110,7 +110,7 @@ Public Class Worksheet
         End Get
     End Property
 
-    Public ReadOnly Property Range(Cell1 As Object, Optional Cell2 As Object = Nothing) As Range
+    Public ReadOnly Property Range(Cell1 As Object) As Range
         Get
             Return New Range(Sheet.Range(CStr(Cell1)))
         End Get

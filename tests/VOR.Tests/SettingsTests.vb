@@ -2,6 +2,8 @@
 Public Class SettingsTests
     <Fact>
     Public Sub Settings_SaveRestoreAndSampleTable()
+        Dim other As String = Inputs.Folder()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dictionary.mdb"), Path.Combine(other, "Dictionary.mdb"))
         Ui.Run(Sub()
                    Ui.Show()
                    Dim main = Ui.Main
@@ -19,10 +21,12 @@ Public Class SettingsTests
                    Assert.Equal("№", main.grdSample.Columns(0).HeaderText)
                    Assert.Equal(main.MmToPx(12), main.grdSample.Columns(0).Width)
                    Assert.StartsWith("Ширина таблицы составляет 163мм", main.lblList.Text)
+                   Ui.FileAnswer = other
+                   main.Button4.PerformClick()
                    main.Button1.PerformClick()
                    Assert.Equal(17, texts.Count)
                    Assert.Equal(main.cmbFont.Items(0), VOR.My.MySettings.Default.mFont.Name)
-                   Assert.Equal(main.pathDB, VOR.My.MySettings.Default.dbPath)
+                   Assert.Equal(other & "\Dictionary.mdb", VOR.My.MySettings.Default.dbPath)
 
                    main.txtTitul.Text = "другое"
                    main.numS1.Value = 30
@@ -38,6 +42,10 @@ Public Class SettingsTests
                    Assert.Contains("Загрузка из настроек.", main.rtfReport.Text)
                    texts.Clear()
                    main.Close()
+                   Ui.Show()
+                   Assert.Equal(other & "\Dictionary.mdb", Ui.Main.pathDB)
+                   VOR.My.MySettings.Default.dbPath = ""
+                   Ui.Main.Close()
                End Sub)
     End Sub
 

@@ -28,16 +28,25 @@ Public Class StartTests
         Assert.True(File.Exists(Path.Combine(programFolder, "News", "tsOpen.png")))
     End Sub
 
+    ''' <summary>
+    ''' Запуск после установки, когда в "Документах" лежит другой файл словаря с данной датой, а путь к
+    ''' нему не сохранён. Возвращает путь к этому файлу.
+    ''' </summary>
+    Private Function StartOver(content As String, written As Date) As String
+        Ui.Show(fresh:=True)
+        Ui.Main.Close()
+        Dim installed As String = Path.Combine(Ui.RikFolder, "Dictionary.mdb")
+        File.WriteAllText(installed, content)
+        File.SetLastWriteTime(installed, written)
+        VOR.My.MySettings.Default.dbPath = ""
+        Ui.Show()
+        Return installed
+    End Function
+
     <Fact>
     Public Sub Start_NewerShippedDictionaryReplacesOlderCopyAndKeepsBackup()
         Ui.Run(Sub()
-                   Ui.Show(fresh:=True)
-                   Ui.Main.Close()
-                   Dim installed As String = Path.Combine(Ui.RikFolder, "Dictionary.mdb")
-                   File.WriteAllText(installed, "старая база")
-                   File.SetLastWriteTime(installed, New Date(2020, 1, 1))
-                   VOR.My.MySettings.Default.dbPath = ""
-                   Ui.Show()
+                   Dim installed As String = StartOver("старая база", New Date(2020, 1, 1))
                    Assert.Equal({"Сохранена копия Вашей базы.", "База данных обновлена."}, Ui.Messages)
                    Assert.Equal("старая база", File.ReadAllText(installed & ".bak"))
                    Assert.Equal(File.ReadAllBytes(Path.Combine(programFolder, "Dictionary.mdb")), File.ReadAllBytes(installed))
@@ -48,13 +57,7 @@ Public Class StartTests
     <Fact>
     Public Sub Start_UnreadableDictionaryIsReportedAndTheWindowOpens()
         Ui.Run(Sub()
-                   Ui.Show(fresh:=True)
-                   Ui.Main.Close()
-                   Dim installed As String = Path.Combine(Ui.RikFolder, "Dictionary.mdb")
-                   File.WriteAllText(installed, "это не база данных")
-                   File.SetLastWriteTime(installed, Now.AddDays(1))
-                   VOR.My.MySettings.Default.dbPath = ""
-                   Ui.Show()
+                   Dim installed As String = StartOver("это не база данных", Now.AddDays(1))
                    Assert.StartsWith("Не удалось открыть таблицу koef", Ui.Messages.Single())
                    Assert.Contains("Используется устаревший словарь", Ui.Main.rtfReport.Text)
                    Assert.True(Ui.Main.Visible)
