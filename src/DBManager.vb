@@ -24,6 +24,17 @@ Public Class DBManager
             dbDa.Fill(tbl)
             adapters(name) = dbDa
             grids(name) = grid
+            ' Столбцы грида создаются один раз и привязаны по именам: новый DataSource (повторное
+            ' открытие вкладки, преобразование единиц) оставляет их заголовки, ширину и выравнивание.
+            If grid.Columns.Count = 0 Then
+                grid.AutoGenerateColumns = False
+                For Each col As DataColumn In tbl.Columns
+                    Dim gridCol As DataGridViewColumn = If(col.DataType Is GetType(Boolean), New DataGridViewCheckBoxColumn(), New DataGridViewTextBoxColumn())
+                    gridCol.DataPropertyName = col.ColumnName
+                    gridCol.HeaderText = col.ColumnName
+                    grid.Columns.Add(gridCol)
+                Next
+            End If
             grid.DataSource = tbl
         Catch ex As Exception
             MsgBox(String.Format("Не удалось открыть таблицу {0} базы данных {1}: {2}", name, pathDB, ex.Message), MsgBoxStyle.Exclamation)

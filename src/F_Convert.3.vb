@@ -62,7 +62,7 @@ Partial Public Class F_Convert
         grdOpen.DataSource = tbl
     End Sub
 
-    Private Sub OpenExcel(File As String)
+    Private Function OpenExcel(File As String) As Boolean
         Dim dbCnt As New OleDbConnection
         Dim dbDa As New OleDbDataAdapter
         Dim oleTables As DataTable
@@ -97,13 +97,14 @@ Partial Public Class F_Convert
             dbDa.Fill(tbl)
             grdOpen.DataSource = tbl
             dbCnt.Close()
+            Return True
         Else
             dbCnt.Close()
             rtfReport.Text = "Листы 'Форма 2' и 'Форма 4' не найдены. Обработка прервана" & vbCrLf & _
                     rtfReport.Text
-            Exit Sub
+            Return False
         End If
-    End Sub
+    End Function
 
     Private Sub OpenXML(File As String)
         'Проверяем наличие входного файла
@@ -181,7 +182,7 @@ Partial Public Class F_Convert
                     Case ".rtf"
                         OpenRTF(file)
                     Case ".xls", ".xlsx"
-                        OpenExcel(file)
+                        If Not OpenExcel(file) Then Return String.Format("Файл {0} не загружен", file)
                     Case ".xml"
                         OpenXML(file)
                         ' XML returns at once. OpenXML builds its own tabs and summary rows, so no

@@ -407,6 +407,8 @@ Partial Public Class F_Convert
             myCollection.Add(numS4.Value)
             myCollection.Add(numS5.Value)
             myCollection.Add(numS6.Value)
+            ' Mono saves a collection setting only when it is assigned, not when it is changed in place.
+            My.Settings.TextList = myCollection
             myCollection = Nothing
             My.Settings.dbPath = pathDB
             My.Settings.Save()
@@ -543,8 +545,8 @@ Partial Public Class F_Convert
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ' Проверка на существование папки
-        Dim currentPath As String = lblPuth.Text
-        ' Explorer is opened only when the text names an existing folder.
+        Dim currentPath As String = Path.GetDirectoryName(pathDB)
+        ' Explorer is opened only when the folder of the database in use exists.
         If Directory.Exists(currentPath) Then
             Process.Start("explorer.exe", currentPath)
         Else

@@ -328,7 +328,7 @@ Partial Public Class F_Convert
             Dim currentIndex As Integer = activeGrid.SelectedRows(0).Index
             Dim newIndex As Integer = currentIndex + direction
 
-            If newIndex < 0 Or newIndex >= activeGrid.Rows.Count Then
+            If newIndex < 0 Or newIndex >= activeGrid.Rows.Count OrElse activeGrid.Rows(newIndex).IsNewRow Then
                 MsgBox("Невозможно переместить строку дальше.")
                 Exit Sub
             End If
@@ -384,7 +384,9 @@ Partial Public Class F_Convert
 
         ' Теперь удаляем выделенные строки
         For Each row As DataGridViewRow In rowsToDelete
-            activeGrid.Rows.Remove(row)
+            ' Строка связанного грида удаляется в источнике: так её удалит и SaveTable.
+            Dim boundRow As DataRowView = TryCast(row.DataBoundItem, DataRowView)
+            If boundRow IsNot Nothing Then boundRow.Delete() Else activeGrid.Rows.Remove(row)
         Next
     End Sub
 

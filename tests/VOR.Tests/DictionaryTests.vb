@@ -52,6 +52,7 @@ Public Class DictionaryTests
                    AddRow(main.grdKoef, "10 м3", "м3", "10")
                    LeaveGrid(main.grdKoef)
                    main.btnConvertData.PerformClick()
+                   Assert.Equal("Ищем", main.grdKoef.Columns(0).HeaderText)
                    Assert.Equal({"4.1", "Засыпка", "м3", "20", "30", "600"}, Ui.Values(Ui.Result().grdVOR)(0))
                    main.tsUndo.PerformClick()
                    Assert.Equal({"4.1", "Засыпка", "10 м3", "2", "300", "600"}, Ui.Values(Ui.Result().grdVOR)(0))
@@ -75,6 +76,7 @@ Public Class DictionaryTests
                    Dim main = Ui.Main
                    File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dictionary.mdb"), Path.Combine(other, "Dictionary.mdb"))
                    OpenTab(main.tabSetting)
+                   main.Button3.PerformClick()
                    Ui.FileAnswer = other
                    main.Button4.PerformClick()
                    Assert.Equal("Выбрана новая папка с базой данных.", Ui.Messages.Last())
@@ -85,14 +87,17 @@ Public Class DictionaryTests
                    OpenTab(main.tabDictionary)
                    Ui.Edit(main.grdKoef, 0, 2, "99")
                    AddRow(main.grdKoef, "5 м", "м", "5")
-                   ' Rows.Remove связанного грида в Mono не удаляет строку источника (см. README).
-                   CType(main.grdKoef.DataSource, DataTable).Rows(1).Delete()
+                   main.grdKoef.Focus()
+                   main.grdKoef.ClearSelection()
+                   main.grdKoef.Rows(1).Selected = True
+                   main.tsDel.PerformClick()
                    LeaveGrid(main.grdKoef)
                    OpenTab(main.tabZnak)
                    Ui.Edit(main.grdZnak, 0, 1, "ШТ")
                    LeaveGrid(main.grdZnak)
 
                    OpenTab(main.tabDictionary)
+                   Assert.Equal("Ищем", main.grdKoef.Columns(0).HeaderText)
                    Dim koef = Ui.Values(main.grdKoef)
                    Assert.Equal({"100 м3", "м3", "99"}, koef(0).Take(3))
                    Assert.DoesNotContain(koef, Function(r) r(0) = "1000 м3")

@@ -174,9 +174,14 @@ Public Class EditTests
                    grid.Rows(0).Selected = True
                    main.tsDown.PerformClick()
                    Assert.Equal({"", "3.1", "3.2"}, Ui.Values(grid).Select(Function(r) r(0)))
+                   grid.ClearSelection()
+                   grid.Rows(2).Selected = True
+                   main.tsDown.PerformClick()
+                   Assert.Equal("Невозможно переместить строку дальше.", Ui.Messages.Last())
+                   Assert.Equal({"", "3.1", "3.2"}, Ui.Values(grid).Select(Function(r) r(0)))
                    grid.Rows(0).Selected = True
                    main.tsDel.PerformClick()
-                   Assert.Equal({"3.2"}, Ui.Values(grid).Select(Function(r) r(0)))
+                   Assert.Equal({"3.1"}, Ui.Values(grid).Select(Function(r) r(0)))
                End Sub)
     End Sub
 End Class

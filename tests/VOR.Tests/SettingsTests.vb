@@ -30,6 +30,9 @@ Public Class SettingsTests
 
                    main.txtTitul.Text = "другое"
                    main.numS1.Value = 30
+                   ' Настройки перечитываются из user.config, как при новом запуске.
+                   VOR.My.MySettings.Default.Reload()
+                   texts = VOR.My.MySettings.Default.TextList
                    main.Button2.PerformClick()
                    Assert.Equal("Ведомость № ", main.txtTitul.Text)
                    Assert.Equal("№", main.txtS1.Text)
