@@ -133,8 +133,14 @@ Partial Public Class F_Convert
                     End If
                 Next
 
-                ' Заполнение сводки
-                grdSvodka.DataSource = tbl
+                ' Заполнение сводки по сопоставленным колонкам. Строки добавляются, а не привязываются:
+                ' к ним добавляются строки следующих файлов и их переставляют.
+                For Each rowSvodka As DataRow In tbl.Rows
+                    Dim n As Integer = grdSvodka.Rows.Add()
+                    For Each col As DataGridViewColumn In grdSvodka.Columns
+                        If col.DataPropertyName <> "" Then grdSvodka(col.Index, n).Value = rowSvodka(col.DataPropertyName)
+                    Next
+                Next
 
                 ' Заполнение локальных смет 
                 For i As Integer = 1 To ds.Tables.Count - 1
@@ -343,13 +349,14 @@ Partial Public Class F_Convert
                         sNaim = CStr(grdOpen.Rows(i).Cells(2).Value)
                     Else
                         sNaim = CStr(grdOpen.Rows(i).Cells(3).Value) 'Разделяем на Наименование работ
-                        ' The unit is the text after the last comma. For example, "Кладка стен,
-                        ' м3" gives unit "м3" and name "Кладка стен". A row with no comma keeps
-                        ' its whole text and an empty unit.
+                        ' The unit is the text after the last comma and the name the text before
+                        ' it. For example, "Кладка стен, м3" or "Кладка стен,м3" gives unit "м3"
+                        ' and name "Кладка стен". A row with no comma keeps its whole text and an
+                        ' empty unit.
                         Dim mass2 As String() = sNaim.Split(",")
                         If mass2.Length > 1 Then
                             sEd = Trim(mass2(mass2.Length - 1))
-                            sNaim = Replace(sNaim, ", " & sEd, "")
+                            sNaim = Trim(sNaim.Substring(0, sNaim.LastIndexOf(",")))
                         End If
                     End If
                     'Формируем таблицу

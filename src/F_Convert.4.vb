@@ -26,10 +26,9 @@ Partial Public Class F_Convert
             ' older and the shipped database is installed.
             If dataOld < dataNew Then
                 Try
-                    ' Overwrite is False, so an existing .bak file makes this copy fail. The
-                    ' failure is swallowed and the older backup is kept. The backup must run
-                    ' before the overwrite below, or the user's data is lost.
-                    FileIO.FileSystem.CopyFile(pathDB, pathDB & ".bak", False)
+                    ' A backup from an earlier update is replaced by the current database. The
+                    ' backup must run before the overwrite below, or the user's data is lost.
+                    FileIO.FileSystem.CopyFile(pathDB, pathDB & ".bak", True)
                     MsgBox("Сохранена копия Вашей базы.")
                 Catch ex As Exception
                 End Try
@@ -136,7 +135,7 @@ Partial Public Class F_Convert
     End Sub
     Private Sub btnConvertData_Click(sender As Object, e As EventArgs) Handles btnConvertData.Click
         ' Конвертируем данные 
-        If TabControl1.SelectedTab IsNot Nothing Then
+        If tabResult.SelectedTab IsNot Nothing Then
             Dim currentTabPage As TabPage = tabResult.SelectedTab
             Dim control As Control = currentTabPage.Controls(0)
             Dim customControl As UC_Result = TryCast(control, UC_Result)
@@ -207,8 +206,8 @@ Partial Public Class F_Convert
         dbManager.SaveTable("znak")
     End Sub
     ''' <summary>
-    ''' In edit mode only the text selected in a TextBox editor is copied. Other editor types copy
-    ''' nothing.
+    ''' In edit mode only the text selected in a TextBox editor is copied. Other editor types, or no
+    ''' selected text, copy nothing.
     ''' </summary>
     Private Sub tsCopy_Click(sender As Object, e As EventArgs) Handles tsCopy.Click
         If activeGrid IsNot Nothing AndAlso activeGrid.SelectedCells.Count > 0 Then
@@ -221,8 +220,8 @@ Partial Public Class F_Convert
                 If TypeOf editingControl Is TextBox Then
                     ' Получаем выделенный текст в текущем текстовом поле
                     Dim selectedText As String = DirectCast(editingControl, TextBox).SelectedText
-                    ' Копируем выделенный текст в буфер обмена
-                    Clipboard.SetText(selectedText)
+                    ' Копируем выделенный текст в буфер обмена; пустой текст буфер не принимает
+                    If selectedText <> "" Then Clipboard.SetText(selectedText)
                 End If
             Else
                 ' Копируем содержимое выделенных ячеек в буфер обмена
@@ -276,6 +275,8 @@ Partial Public Class F_Convert
             Else
                 ' Получаем текст из буфера обмена
                 Dim clipboardText As String = Clipboard.GetText()
+                ' Таблицы завершают каждую строку переводом строки: последний не даёт пустой строки
+                If clipboardText.EndsWith(vbCrLf) Then clipboardText = clipboardText.Substring(0, clipboardText.Length - 2)
 
                 ' Получаем текущую ячейку в таблице
                 Dim outCol As Integer = activeGrid.CurrentCell.ColumnIndex
@@ -382,8 +383,11 @@ Partial Public Class F_Convert
             Dim newFont As New Font(cmbFont.SelectedItem.ToString, Convert.ToInt32(numFontSize.Value))
             Font = newFont
             My.Settings.mFont = newFont
-            Dim newFontExcel As New Font(cmbFontExcel.SelectedItem.ToString, Convert.ToInt32(numFontSizeExcel.Value))
-            My.Settings.mFontExcel = newFontExcel
+            ' Шрифт Excel, которого нет в системе, не выбран в списке: сохранённый остаётся.
+            If cmbFontExcel.SelectedItem IsNot Nothing Then
+                Dim newFontExcel As New Font(cmbFontExcel.SelectedItem.ToString, Convert.ToInt32(numFontSizeExcel.Value))
+                My.Settings.mFontExcel = newFontExcel
+            End If
 
             ' The order is fixed: eleven texts at indexes 0 to 10, then the six widths at 11 to
             ' 16. The readers below use the same indexes.
@@ -501,7 +505,9 @@ Partial Public Class F_Convert
     ''' </summary>
     Public Function MmToPx(ByVal mm As Double) As Integer
         ' Получаем DPI экрана
-        Dim dpi As Single = Graphics.FromHwnd(IntPtr.Zero).DpiX
+        Dim g As Graphics = Graphics.FromHwnd(IntPtr.Zero)
+        Dim dpi As Single = g.DpiX
+        g.Dispose()
 
         ' Конвертируем мм в пиксели
         Dim pixels As Integer = CInt(mm * (dpi / 25.4))
@@ -526,6 +532,7 @@ Partial Public Class F_Convert
             .Columns(4).Width = Math.Max(.Columns(4).MinimumWidth, MmToPx(numS5.Value))
             .Columns(5).HeaderText = txtS6.Text
             .Columns(5).Width = Math.Max(.Columns(5).MinimumWidth, MmToPx(numS6.Value))
+            .Rows.Clear()
             .Rows.Add()
             .Rows.Add()
         End With

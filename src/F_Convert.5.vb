@@ -38,23 +38,25 @@ Partial Public Class F_Convert
 					End If
 					Dim uc As UC_Result = TryCast(tabResult.TabPages(a).Controls(0), UC_Result)
 					' The name is cut to 25 characters, leaving room for a "_N" suffix within
-					' Excel's 31-character sheet-name limit. Then : \ / ? * are stripped.
+					' Excel's 31-character sheet-name limit. Then : \ / ? * [ ] are stripped.
 					Dim Nazv$ = Mid(grdSvodka.Rows(a - 1).Cells(3).Value.ToString, 1, 25)
 					Nazv = Replace(Nazv, ":", "")
 					Nazv = Replace(Nazv, "\", "")
 					Nazv = Replace(Nazv, "/", "")
 					Nazv = Replace(Nazv, "?", "")
 					Nazv = Replace(Nazv, "*", "")
+					Nazv = Replace(Nazv, "[", "")
+					Nazv = Replace(Nazv, "]", "")
 					Dim NazvO = Nazv
 					Dim I_ = 1
 					Dim FlagExist = True
-					' Every sheet is checked, including the one being renamed. On a clash the
-					' suffix is rebuilt from the base name, so a third "Смета" becomes "Смета_2",
-					' not "Смета_1_2".
+					' Every sheet is checked, including the one being renamed, with case ignored as in
+					' Excel. On a clash the suffix is rebuilt from the base name, so a third "Смета"
+					' becomes "Смета_2", not "Смета_1_2".
 					Do While FlagExist
 						FlagExist = False
 						For Each Sheet As Excel.Worksheet In ExcelWorkBook.Sheets
-							If Sheet.Name = Nazv Then
+							If StrComp(Sheet.Name, Nazv, CompareMethod.Text) = 0 Then
 								FlagExist = True
 								Nazv = NazvO & "_" & I_
 								I_ += 1
@@ -218,7 +220,7 @@ Partial Public Class F_Convert
 						' amount colours the whole row A:F red.
 						If IsDBNull(dT.Rows(i)(5)) = False Then
 							If dT.Rows(i)(5) < 0 Then
-								ExcelWorkSheet.Range("A" & i + 14 & ":F" & i + 14).Interior.Color = Drawing.Color.Red
+								ExcelWorkSheet.Range("A" & i + 14 & ":F" & i + 14).Interior.Color = RGB(255, 0, 0)
 							End If
 						End If
 
@@ -271,8 +273,8 @@ Partial Public Class F_Convert
 					ExcelWorkSheet.Range("F" & (i + 14) & ":" & "F" & (i + 16)).NumberFormat = "#,##0"
 					' This saves a cross-sheet reference to this sheet's grand total, e.g.
 					' ='Смета_1'!F36, which the summary sheet later uses as a formula. The quotes
-					' allow names that contain spaces.
-					grdSvodka(colFormula.Index, a - 1).Value = "='" & ExcelWorkSheet.Name & "'!F" & (i + 16)
+					' allow names that contain spaces; an apostrophe in the name is doubled.
+					grdSvodka(colFormula.Index, a - 1).Value = "='" & Replace(ExcelWorkSheet.Name, "'", "''") & "'!F" & (i + 16)
 
 					ExcelWorkSheet.Range("A" & (i + 14) & ":" & "F" & (i + 14)).Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous
 					ExcelWorkSheet.Range("A" & (i + 14) & ":" & "F" & (i + 14)).Borders(Excel.XlBordersIndex.xlEdgeBottom).Weight = Excel.XlBorderWeight.xlThin
@@ -384,7 +386,13 @@ Partial Public Class F_Convert
 			' Alerts are off so SaveAs replaces an existing file without Excel asking again. They
 			' are switched back on afterwards.
 			ExcelApp.DisplayAlerts = False
-			ExcelWorkBook.SaveAs(s.FileName)
+			Try
+				ExcelWorkBook.SaveAs(s.FileName)
+			Catch ex As Exception
+				rtfReport.Text = FormatDateTime(Now, DateFormat.LongTime) &
+								 String.Format(" Ошибка при сохранении книги. {0}", ex.Message) &
+								 vbNewLine & rtfReport.Text
+			End Try
 			ExcelApp.DisplayAlerts = True
 			tsProgress.Visible = False
 			rtfReport.Text = FormatDateTime(Now, DateFormat.LongTime) & "Обработка завершена" & vbNewLine & rtfReport.Text

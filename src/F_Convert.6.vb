@@ -56,10 +56,10 @@ Partial Public Class F_Convert
         'Если таб - активный
         If e.Index = tabCtrl.SelectedIndex Then
             textBrush = New SolidBrush(Color.Blue)
-            g.FillRectangle(New SolidBrush(Color.LightGray), tabBounds)
+            g.FillRectangle(Brushes.LightGray, tabBounds)
         Else
             textBrush = New SolidBrush(Color.Black)
-            g.FillRectangle(New SolidBrush(Color.White), tabBounds)
+            g.FillRectangle(Brushes.White, tabBounds)
         End If
 
         Dim tabName = tabCtrl.TabPages(e.Index).Text
@@ -70,6 +70,7 @@ Partial Public Class F_Convert
 
         g.DrawString(tabName, tabCtrl.Font, textBrush, tabBounds, sf)
         textBrush.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub tabResult_DrawItem(sender As Object, e As DrawItemEventArgs) Handles tabResult.DrawItem
@@ -81,10 +82,10 @@ Partial Public Class F_Convert
         'Если таб - активный
         If e.Index = tabCtrl.SelectedIndex Then
             textBrush = New SolidBrush(Color.Blue)
-            g.FillRectangle(New SolidBrush(Color.LightGray), tabBounds)
+            g.FillRectangle(Brushes.LightGray, tabBounds)
         Else
             textBrush = New SolidBrush(Color.Black)
-            g.FillRectangle(New SolidBrush(Color.White), tabBounds)
+            g.FillRectangle(Brushes.White, tabBounds)
         End If
 
         Dim tabName = tabCtrl.TabPages(e.Index).Text
@@ -95,6 +96,7 @@ Partial Public Class F_Convert
 
         g.DrawString(tabName, tabCtrl.Font, textBrush, tabBounds, sf)
         textBrush.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub ToolStripButton7_Click(sender As Object, e As EventArgs) Handles ToolStripButton7.Click
@@ -224,7 +226,7 @@ Partial Public Class F_Convert
                 If Not row.IsNewRow Then
                     Dim newRow As DataRow = tableSvodka.NewRow()
                     For i As Integer = 0 To grdSvodka.Columns.Count - 1
-                        newRow(i) = row.Cells(i).Value
+                        newRow(i) = If(row.Cells(i).Value, DBNull.Value)
                     Next
                     tableSvodka.Rows.Add(newRow)
                 End If

@@ -211,7 +211,7 @@ Public Class UC_Result
             End Try
 
             'Проверка на ценовой анализ
-            If grdVOR.Rows(n).Cells(2).Value = "т" Then
+            If Convert.ToString(grdVOR.Rows(n).Cells(2).Value) = "т" Then
                 If grdVOR.Rows(n).Cells(3).Value < 0.01 _
                     AndAlso grdVOR.Rows(n).Cells(3).Value > 0 Then
                     grdVOR.Rows(n).Cells(2).Value = "кг"
@@ -225,8 +225,8 @@ Public Class UC_Result
                 End If
             End If
 
-            If grdVOR.Rows(n).Cells(0).Value <> "" _
-                And grdVOR.Rows(n).Cells(1).Value <> "" _
+            If Convert.ToString(grdVOR.Rows(n).Cells(0).Value) <> "" _
+                And Convert.ToString(grdVOR.Rows(n).Cells(1).Value) <> "" _
                 AndAlso Not IsNumeric(grdVOR.Rows(n).Cells(5).Value) Then
 
                 grdVOR.Rows(n).DefaultCellStyle.BackColor = Color.LightCoral
@@ -385,8 +385,8 @@ Public Class UC_Result
             Dim nom As Integer = 1
             Dim mestaNo As String = ""
 
-            ' The prefix is the part before the first dot of the edited cell. It is taken only
-            ' when the edited value contains a dot.
+            ' The prefix is the part before the first dot of the edited cell. Rows are renumbered
+            ' only when the edited value contains a dot, so a typed heading leaves the numbers.
             Dim masSplit1 = Split(grdVOR.Rows(grdVOR.CurrentCell.RowIndex).Cells(0).Value, ".")
             If masSplit1.Length > 1 Then
                 mestaNo = masSplit1(0)
@@ -398,7 +398,7 @@ Public Class UC_Result
             ' "2.5" into "3.1", "Раздел", "3.2".
             For i As Integer = 0 To grdVOR.Rows.Count - 2
                 Dim masSplit2 = Split(grdVOR.Rows(i).Cells(0).Value, ".")
-                If masSplit2.Length > 1 Then
+                If masSplit2.Length > 1 AndAlso masSplit1.Length > 1 Then
                     grdVOR.Rows(i).Cells(0).Value = mestaNo & "." & nom
                     nom = nom + 1
                 End If
@@ -766,6 +766,7 @@ Public Class UC_Result
             UndoStack.Push(CopyDataGridViewState(dgv))
             ' Очищаем стек повторения, так как мы сделали новое изменение
             RedoStack.Clear()
+            UpdateUndoRedoButtons()
 
         End Sub
 

@@ -283,10 +283,10 @@ Public Class Range
     End Function
 
     ''' <summary>
-    ''' Цвет Excel: System.Drawing.Color или число BGR (как даёт RGB), в том числе строкой.
+    ''' Цвет Excel: число BGR (как даёт RGB), в том числе строкой. Структуру System.Drawing.Color, как и
+    ''' COM, не принимает.
     ''' </summary>
     Friend Shared Function ToXLColor(value As Object) As XLColor
-        If TypeOf value Is System.Drawing.Color Then Return XLColor.FromColor(value)
         Dim bgr As Integer = CInt(value)
         Return XLColor.FromArgb(bgr And &HFF, (bgr >> 8) And &HFF, (bgr >> 16) And &HFF)
     End Function

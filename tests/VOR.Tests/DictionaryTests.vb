@@ -93,7 +93,10 @@ Public Class DictionaryTests
                    main.tsDel.PerformClick()
                    LeaveGrid(main.grdKoef)
                    OpenTab(main.tabZnak)
-                   Ui.Edit(main.grdZnak, 0, 1, "ШТ")
+                   ' Правка ещё открыта, когда фокус уходит из грида.
+                   main.grdZnak.CurrentCell = main.grdZnak(1, 0)
+                   main.grdZnak.BeginEdit(True)
+                   main.grdZnak.EditingControl.Text = "ШТ"
                    LeaveGrid(main.grdZnak)
 
                    OpenTab(main.tabDictionary)

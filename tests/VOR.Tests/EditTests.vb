@@ -27,15 +27,20 @@ Public Class EditTests
                    Ui.Main.tsCut.PerformClick()
                    Assert.Contains("м3", Clipboard.GetText())
                    Assert.Equal("", Cell(uc, 1, 2))
-                   Clipboard.SetText("Засыпка" & vbTab & "т")
-                   grid.CurrentCell = grid(1, 2)
+                   ' В режиме правки без выделенного текста копировать нечего.
+                   grid.BeginEdit(False)
+                   Ui.Main.tsCopy.PerformClick()
+                   grid.EndEdit()
+                   ' Строка из таблицы кончается переводом строки: ячейка ниже не затирается.
+                   Clipboard.SetText("Засыпка" & vbTab & "т" & vbCrLf)
+                   grid.CurrentCell = grid(1, 1)
                    Ui.Main.tsPaste.PerformClick()
-                   Assert.Equal({"Засыпка", "т"}, {Cell(uc, 2, 1), Cell(uc, 2, 2)})
-                   grid.CurrentCell = grid(1, 2)
+                   Assert.Equal({"Засыпка", "т", "Кладка стен"}, {Cell(uc, 1, 1), Cell(uc, 1, 2), Cell(uc, 2, 1)})
+                   grid.CurrentCell = grid(1, 1)
                    Ui.Press(Keys.Delete)
-                   Assert.Equal("", Cell(uc, 2, 1))
+                   Assert.Equal("", Cell(uc, 1, 1))
                    Ui.Press(Keys.Control Or Keys.Z)
-                   Assert.Equal("Засыпка", Cell(uc, 2, 1))
+                   Assert.Equal("Засыпка", Cell(uc, 1, 1))
                End Sub)
     End Sub
 
@@ -103,6 +108,8 @@ Public Class EditTests
                    Assert.Equal(FormatNumber(31, 3), Ui.Main.grdSvodka(2, 0).Value)
                    Ui.Edit(uc.grdVOR, 1, 0, "3,7")
                    Assert.Equal({"", "3.1", "3.2"}, Ui.Values(uc.grdVOR).Select(Function(r) r(0)))
+                   Ui.Edit(uc.grdVOR, 0, 0, "Раздел")
+                   Assert.Equal({"Раздел", "3.1", "3.2"}, Ui.Values(uc.grdVOR).Select(Function(r) r(0)))
                    uc.txtLot.Text = "Лот 7"
                    Ui.Raise(uc.txtLot, "OnKeyUp", New KeyEventArgs(Keys.D7))
                    Assert.Equal("Лот 7", Ui.Main.grdSvodka.Rows(0).Cells("colSnaim").Value)

@@ -18,6 +18,10 @@ Public Class ExportTests
                    Ui.Main.tsExcel.PerformClick()
                    Assert.True(Not Ui.Main.rtfReport.Text.Contains("ошибка"), Ui.Main.rtfReport.Text)
                    Assert.Contains("Обработка завершена", Ui.Main.rtfReport.Text)
+                   ' В /proc файл не создать: ошибка сохранения попадает в журнал.
+                   Ui.FileAnswer = "/proc/vor.xlsx"
+                   Ui.Main.tsExcel.PerformClick()
+                   Assert.Contains("Ошибка при сохранении книги", Ui.Main.rtfReport.Text)
                End Sub)
         Using book As New XLWorkbook(target)
             Assert.Equal({"Сводная", "02-01-05", "02-01-05_1", "Корпус AB подземная ча"}, book.Worksheets.Select(Function(s) s.Name))

@@ -14,7 +14,8 @@ Public Class SettingsTests
                    Assert.Contains("В настройках нет предъустановок.", main.rtfReport.Text)
 
                    main.cmbFont.SelectedIndex = 0
-                   main.cmbFontExcel.SelectedIndex = 0
+                   ' Шрифт Excel из настроек не установлен: в списке ничего не выбрано.
+                   main.cmbFontExcel.SelectedIndex = -1
                    main.txtTitul.Text = "Ведомость № "
                    main.txtS1.Text = "№"
                    main.numS1.Value = 12

@@ -29,8 +29,8 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
-    ''' Запуск после установки, когда в "Документах" лежит другой файл словаря с данной датой, а путь к
-    ''' нему не сохранён. Возвращает путь к этому файлу.
+    ''' Запуск после установки, когда в "Документах" лежит другой файл словаря с данной датой и копия от
+    ''' прошлого обновления, а путь к словарю не сохранён. Возвращает путь к этому файлу.
     ''' </summary>
     Private Function StartOver(content As String, written As Date) As String
         Ui.Show(fresh:=True)
@@ -38,6 +38,7 @@ Public Class StartTests
         Dim installed As String = Path.Combine(Ui.RikFolder, "Dictionary.mdb")
         File.WriteAllText(installed, content)
         File.SetLastWriteTime(installed, written)
+        File.WriteAllText(installed & ".bak", "прошлая копия")
         VOR.My.MySettings.Default.dbPath = ""
         Ui.Show()
         Return installed
