@@ -274,7 +274,7 @@ Partial Public Class F_Convert
         tabResult.SelectedIndex = cmbTab.SelectedIndex
     End Sub
 
-    Private Sub ToolStripButton10_Click(sender As Object, e As EventArgs) Handles tsSSort.Click
+    Private Sub tsSSort_Click(sender As Object, e As EventArgs) Handles tsSSort.Click
         ' Проверяем, есть ли строки в grdSvodka
         If grdSvodka.Rows.Count = 0 Then Return
 

@@ -43,7 +43,7 @@ Partial Class UC_Result
         Me.txtSoedEdinica = New System.Windows.Forms.TextBox()
         Me.txtSoedSumm = New System.Windows.Forms.TextBox()
         Me.txtSoedName = New System.Windows.Forms.TextBox()
-        Me.brnSoed = New System.Windows.Forms.Button()
+        Me.btnSoed = New System.Windows.Forms.Button()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.tblMain.SuspendLayout()
         Me.Panel1.SuspendLayout()
@@ -225,7 +225,7 @@ Partial Class UC_Result
         Me.tblEdit.Controls.Add(Me.txtSoedEdinica, 5, 0)
         Me.tblEdit.Controls.Add(Me.txtSoedSumm, 6, 0)
         Me.tblEdit.Controls.Add(Me.txtSoedName, 2, 0)
-        Me.tblEdit.Controls.Add(Me.brnSoed, 1, 0)
+        Me.tblEdit.Controls.Add(Me.btnSoed, 1, 0)
         Me.tblEdit.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tblEdit.Location = New System.Drawing.Point(3, 28)
         Me.tblEdit.Name = "tblEdit"
@@ -283,16 +283,16 @@ Partial Class UC_Result
         Me.txtSoedName.Size = New System.Drawing.Size(44, 57)
         Me.txtSoedName.TabIndex = 11
         '
-        'brnSoed
+        'btnSoed
         '
-        Me.brnSoed.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
-        Me.brnSoed.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.brnSoed.Location = New System.Drawing.Point(23, 3)
-        Me.brnSoed.Name = "brnSoed"
-        Me.brnSoed.Size = New System.Drawing.Size(14, 57)
-        Me.brnSoed.TabIndex = 12
-        Me.ToolTip1.SetToolTip(Me.brnSoed, "Объединить выбранные строки в одну")
-        Me.brnSoed.UseVisualStyleBackColor = False
+        Me.btnSoed.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.btnSoed.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.btnSoed.Location = New System.Drawing.Point(23, 3)
+        Me.btnSoed.Name = "btnSoed"
+        Me.btnSoed.Size = New System.Drawing.Size(14, 57)
+        Me.btnSoed.TabIndex = 12
+        Me.ToolTip1.SetToolTip(Me.btnSoed, "Объединить выбранные строки в одну")
+        Me.btnSoed.UseVisualStyleBackColor = False
         '
         'ToolTip1
         '
@@ -340,5 +340,5 @@ Partial Class UC_Result
     Friend WithEvents tblOsnova As TableLayoutPanel
     Friend WithEvents txtSoedName As TextBox
     Friend WithEvents ToolTip1 As ToolTip
-    Friend WithEvents brnSoed As Button
+    Friend WithEvents btnSoed As Button
 End Class

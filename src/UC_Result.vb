@@ -115,9 +115,9 @@ Public Class UC_Result
 
     ''' <summary>
     ''' Clearing the columns also removes all rows. Columns are named Col1, Col2 and so on, with
-    ''' headers from the table. With bakup True the data is shown as given and no conversion runs.
+    ''' headers from the table. With backup True the data is shown as given and no conversion runs.
     ''' </summary>
-    Public Sub FillDataGrid(data As DataTable, bakup As Boolean)
+    Public Sub FillDataGrid(data As DataTable, backup As Boolean)
         'Очищаем данные в гриде
         grdVOR.Columns.Clear()
 
@@ -159,7 +159,7 @@ Public Class UC_Result
             F_Convert.rtfReport.Text = FormatDateTime(Now, DateFormat.LongTime) & " " & "Ошибка форматирования страницы" & vbNewLine & F_Convert.rtfReport.Text
         End Try
 
-        If bakup = False Then
+        If backup = False Then
             Convert_Data()
         Else
         End If
@@ -568,19 +568,19 @@ Public Class UC_Result
     ''' six columns.
     ''' </summary>
     Private Sub tblSetSize()
-        Dim weidth As Integer
+        Dim width As Integer
         Dim height As Integer
 
-        weidth = grdVOR.RowHeadersWidth
+        width = grdVOR.RowHeadersWidth
 
         tblEdit.ColumnStyles(0).Width = grdVOR.RowHeadersWidth
         For i As Integer = 0 To grdVOR.Columns.Count - 1
             tblEdit.ColumnStyles(i + 1).Width = grdVOR.Columns(i).Width
 
-            weidth = weidth + grdVOR.Columns(i).Width
+            width = width + grdVOR.Columns(i).Width
         Next
 
-        tblOsnova.Width = weidth
+        tblOsnova.Width = width
 
         If grdVOR.SelectedRows.Count > 1 Then
 
@@ -710,7 +710,7 @@ Public Class UC_Result
 
     End Sub
 
-    Private Sub brnSoed_Click(sender As Object, e As EventArgs) Handles brnSoed.Click
+    Private Sub btnSoed_Click(sender As Object, e As EventArgs) Handles btnSoed.Click
         'Сохраняем номер первой выбранной строки
         Dim newid As String = grdVOR.SelectedRows(0).Cells(0).Value
 

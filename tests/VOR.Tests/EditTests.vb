@@ -130,7 +130,7 @@ Public Class EditTests
                    grid.CurrentCell = grid(0, 0)
                    grid.Rows(0).Selected = True
                    grid.Rows(1).Selected = True
-                   Ui.Result().brnSoed.PerformClick()
+                   Ui.Result().btnSoed.PerformClick()
                    Dim rows = Ui.Values(grid)
                    Assert.Equal(2, rows.Count)
                    Assert.Equal({"м3", "12", "2500", "30000"}, rows(0).Skip(2))
