@@ -1,5 +1,4 @@
 Imports System.Runtime.InteropServices
-Imports VB = Microsoft.VisualBasic
 Imports Excel = Microsoft.Office.Interop.Excel
 
 Partial Public Class F_Convert
@@ -117,8 +116,7 @@ Partial Public Class F_Convert
 					' Rows 10–12 hold the column headings and row 13 holds the column numbers 1–6,
 					' so item rows start at 14. The table must have at least six columns,
 					' otherwise this sheet fails and is logged.
-					Dim dT As New DataTable
-					dT = uc.GetDataGridData
+					Dim dT As DataTable = uc.GetDataGridData
 					tsProgress.Value = 0
 					tsProgress.Visible = True
 					tsProgress.Maximum = dT.Rows.Count

@@ -63,9 +63,8 @@ Partial Public Class F_Convert
     End Sub
 
     Private Function OpenExcel(File As String) As Boolean
-        Dim dbCnt As New OleDbConnection
+        Dim dbCnt As OleDbConnection
         Dim dbDa As New OleDbDataAdapter
-        Dim oleTables As DataTable
 
         Try
             ' The ACE provider is tried first, with Jet as the fallback for older .xls files.
@@ -80,7 +79,6 @@ Partial Public Class F_Convert
         End Try
 
         'Получим перечень таблиц
-        oleTables = dbCnt.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
         Dim TabList As String() = (From d As DataRow In dbCnt.GetSchema("Tables", {Nothing, Nothing, Nothing, "TABLE"}) _
             Select TableName = d.Item("TABLE_NAME").ToString).Distinct().ToArray
 
@@ -407,7 +405,7 @@ Partial Public Class F_Convert
             {Shifr,
              ucResult.InputObject,
              DTSumm,
-             Replace(CStr(ShifrTitul), "ЛОКАЛЬНАЯ СМЕТА № ", ""),
+             Replace(ShifrTitul, "ЛОКАЛЬНАЯ СМЕТА № ", ""),
              "",
              ucResult.InputTitul,
              ucResult.InputLot,

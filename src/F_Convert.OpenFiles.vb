@@ -1,5 +1,3 @@
-Imports System.Data.OleDb
-Imports System.IO
 Partial Public Class F_Convert
     Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,4 @@
-Imports System.Data.OleDb
 Imports System.IO
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Rebar
 
 Partial Public Class F_Convert
     Inherits System.Windows.Forms.Form
@@ -99,9 +97,7 @@ Partial Public Class F_Convert
     ''' cleared, so old marks stay after a value changes. For example, A, B, A and an empty cell
     ''' mark both A cells.
     ''' </summary>
-    Private Sub HighlightDuplicates(columnIndex As Integer, dgw As DataGridView)
-
-        Dim grid As DataGridView = dgw
+    Private Sub HighlightDuplicates(columnIndex As Integer, grid As DataGridView)
 
         ' Словарь для хранения ячеек с одинаковыми значениями
         Dim duplicateCells As New Dictionary(Of String, List(Of DataGridViewCell))()

@@ -1,4 +1,3 @@
-Imports Microsoft.Office.Interop
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class F_Convert
     Inherits System.Windows.Forms.Form

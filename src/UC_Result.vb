@@ -1,5 +1,3 @@
-Imports System.Windows.Forms.DataGridView
-
 Public Class UC_Result
 
 #Region "Controlls etc"
@@ -107,10 +105,6 @@ Public Class UC_Result
 
     Public Sub New()
         InitializeComponent()
-
-        AddHandler grdVOR.Enter, AddressOf grdVOR_Enter
-        AddHandler grdVOR.Leave, AddressOf grdVOR_Leave
-
     End Sub
 
     ''' <summary>
@@ -161,7 +155,6 @@ Public Class UC_Result
 
         If backup = False Then
             Convert_Data()
-        Else
         End If
 
     End Sub

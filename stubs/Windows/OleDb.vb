@@ -10,19 +10,12 @@ Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
 
-    Public NotInheritable Class OleDbSchemaGuid
-        Public Shared ReadOnly Tables As New Guid("c8b52229-5cf3-11ce-ade5-00aa0044773d")
-    End Class
-
     Public Class OleDbConnection
         Private ReadOnly dataSource As String = ""
         Private ReadOnly isExcel As Boolean
         Friend Sqlite As SqliteConnection
         ' Листы книги по именам, без "$"
         Friend Sheets As Dictionary(Of String, DataTable)
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(connectionString As String)
             Dim builder As New DbConnectionStringBuilder With {.ConnectionString = connectionString}
@@ -45,10 +38,6 @@ Namespace Global.System.Data.OleDb
             Sqlite = Nothing
             Sheets = Nothing
         End Sub
-
-        Public Function GetOleDbSchemaTable(schema As Guid, restrictions As Object()) As DataTable
-            Return GetSchema("Tables", Nothing)
-        End Function
 
         ''' <summary>
         ''' Листы книги как таблицы провайдера: "Лист1$", а имя с пробелом в кавычках - "'Форма 2$'".
