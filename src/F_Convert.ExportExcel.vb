@@ -84,14 +84,12 @@ Partial Public Class F_Convert
 					' numbers.
 					ExcelWorkSheet.Range("A:A").NumberFormat = "@"
 					ExcelWorkSheet.Range("A1").Value = uc.InputTitul
-					' -4108 is Excel's xlCenter. It is used for both horizontal and vertical
-					' centring throughout.
-					ExcelWorkSheet.Range("A1:F1").Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("A1:F1").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("A1").Font.Bold = True
 					ExcelWorkSheet.Range("A1:F1").Merge()
 
 					ExcelWorkSheet.Range("A3").Value = uc.InputLot
-					ExcelWorkSheet.Range("A3:F3").Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("A3:F3").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("A3").Font.Bold = True
 					ExcelWorkSheet.Range("A3:F3").Merge()
 					ExcelWorkSheet.Range("A3").WrapText = True
@@ -123,74 +121,74 @@ Partial Public Class F_Convert
 					tsReport.Text = "Выгрузка " & tabResult.TabPages(a).Text
 					rtfReport.Text = FormatDateTime(Now, DateFormat.LongTime) & String.Format(" {0} начало выгрузки", tabResult.TabPages(a).Text) & vbNewLine & rtfReport.Text
 					ExcelWorkSheet.Range("A10").Value = dT.Columns(0).ColumnName
-					ExcelWorkSheet.Range("A10").Cells.HorizontalAlignment = -4108
-					ExcelWorkSheet.Range("A10").Cells.VerticalAlignment = -4108
+					ExcelWorkSheet.Range("A10").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+					ExcelWorkSheet.Range("A10").Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 					ExcelWorkSheet.Range("A10:A12").Merge()
 					ExcelWorkSheet.Range("A10").WrapText = True
 					ExcelWorkSheet.Range("A10:A12").BorderAround(, Excel.XlBorderWeight.xlThin)
 					ExcelWorkSheet.Range("A13").Value = "1"
 					ExcelWorkSheet.Range("A13").BorderAround(, Excel.XlBorderWeight.xlThin)
-					ExcelWorkSheet.Range("A13").Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("A13").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("B10").Value = dT.Columns(1).ColumnName
-					ExcelWorkSheet.Range("B10").Cells.HorizontalAlignment = -4108
-					ExcelWorkSheet.Range("B10").Cells.VerticalAlignment = -4108
+					ExcelWorkSheet.Range("B10").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+					ExcelWorkSheet.Range("B10").Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 					ExcelWorkSheet.Range("B10:B12").Merge()
 					ExcelWorkSheet.Range("B10").WrapText = True
 					ExcelWorkSheet.Range("B10:B12").BorderAround(, Excel.XlBorderWeight.xlThin)
 					ExcelWorkSheet.Range("B13").Value = "2"
 					ExcelWorkSheet.Range("B13").BorderAround(, Excel.XlBorderWeight.xlThin)
-					ExcelWorkSheet.Range("B13").Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("B13").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("C10").Value = dT.Columns(2).ColumnName
-					ExcelWorkSheet.Range("C10").Cells.HorizontalAlignment = -4108
-					ExcelWorkSheet.Range("C10").Cells.VerticalAlignment = -4108
+					ExcelWorkSheet.Range("C10").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+					ExcelWorkSheet.Range("C10").Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 					ExcelWorkSheet.Range("C10:C12").Merge()
 					ExcelWorkSheet.Range("C10").WrapText = True
 					ExcelWorkSheet.Range("C10:C12").BorderAround(, Excel.XlBorderWeight.xlThin)
 					ExcelWorkSheet.Range("C13").Value = "3"
 					ExcelWorkSheet.Range("C13").BorderAround(, Excel.XlBorderWeight.xlThin)
-					ExcelWorkSheet.Range("C13").Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("C13").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("D10").Value = dT.Columns(3).ColumnName
-					ExcelWorkSheet.Range("D10").Cells.HorizontalAlignment = -4108
-					ExcelWorkSheet.Range("D10").Cells.VerticalAlignment = -4108
+					ExcelWorkSheet.Range("D10").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+					ExcelWorkSheet.Range("D10").Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 					ExcelWorkSheet.Range("D10:D12").Merge()
 					ExcelWorkSheet.Range("D10").WrapText = True
 					ExcelWorkSheet.Range("D10:D12").BorderAround(, Excel.XlBorderWeight.xlThin)
 					ExcelWorkSheet.Range("D13").Value = "4"
 					ExcelWorkSheet.Range("D13").BorderAround(, Excel.XlBorderWeight.xlThin)
-					ExcelWorkSheet.Range("D13").Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("D13").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("E10").Value = "Стоимость, сом"
-					ExcelWorkSheet.Range("E10").Cells.HorizontalAlignment = -4108
-					ExcelWorkSheet.Range("E10").Cells.VerticalAlignment = -4108
+					ExcelWorkSheet.Range("E10").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+					ExcelWorkSheet.Range("E10").Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 					ExcelWorkSheet.Range("E10:F10").Merge()
 					ExcelWorkSheet.Range("E10").WrapText = True
 					ExcelWorkSheet.Range("E10:F10").BorderAround(, Excel.XlBorderWeight.xlThin)
 					ExcelWorkSheet.Range("E13").Value = "5"
 					ExcelWorkSheet.Range("E13").BorderAround(, Excel.XlBorderWeight.xlThin)
-					ExcelWorkSheet.Range("E13").Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("E13").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("E11").Value = dT.Columns(4).ColumnName
-					ExcelWorkSheet.Range("E11").Cells.HorizontalAlignment = -4108
-					ExcelWorkSheet.Range("E11").Cells.VerticalAlignment = -4108
+					ExcelWorkSheet.Range("E11").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+					ExcelWorkSheet.Range("E11").Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 					ExcelWorkSheet.Range("E11:E12").Merge()
 					ExcelWorkSheet.Range("E11").WrapText = True
 					ExcelWorkSheet.Range("E11:E12").BorderAround(, Excel.XlBorderWeight.xlThin)
 					ExcelWorkSheet.Range("F11").Value = dT.Columns(5).ColumnName
-					ExcelWorkSheet.Range("F11").Cells.HorizontalAlignment = -4108
-					ExcelWorkSheet.Range("F11").Cells.VerticalAlignment = -4108
+					ExcelWorkSheet.Range("F11").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+					ExcelWorkSheet.Range("F11").Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 					ExcelWorkSheet.Range("F11:F12").Merge()
 					ExcelWorkSheet.Range("F11").WrapText = True
 					ExcelWorkSheet.Range("F11:F12").BorderAround(, Excel.XlBorderWeight.xlThin)
 					ExcelWorkSheet.Range("F13").Value = "6"
 					ExcelWorkSheet.Range("F13").BorderAround(, Excel.XlBorderWeight.xlThin)
-					ExcelWorkSheet.Range("F13").Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("F13").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 
-					ExcelWorkSheet.Range("A10:F12").BorderAround2(1, 3)
+					ExcelWorkSheet.Range("A10:F12").BorderAround2(Excel.XlLineStyle.xlContinuous, 3)
 
 					i = 0
 					' Table row i goes to sheet row i + 14.
 					Do Until i = dT.Rows.Count
 						ExcelWorkSheet.Range("A" & (i + 14)).Value = dT.Rows(i)(0).ToString
 						ExcelWorkSheet.Range("A" & (i + 14)).BorderAround(, Excel.XlBorderWeight.xlThin)
-						ExcelWorkSheet.Range("A" & (i + 14)).Cells.HorizontalAlignment = -4108
+						ExcelWorkSheet.Range("A" & (i + 14)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 						ExcelWorkSheet.Range("B" & (i + 14)).Value = dT.Rows(i)(1).ToString
 						ExcelWorkSheet.Range("B" & (i + 14)).BorderAround(, Excel.XlBorderWeight.xlThin)
 						ExcelWorkSheet.Range("B" & (i + 14)).WrapText = True
@@ -199,20 +197,20 @@ Partial Public Class F_Convert
 						If Len(dT.Rows(i)(0).ToString) = 0 Then
 							ExcelWorkSheet.Range("B" & (i + 14)).Font.Italic = True
 							ExcelWorkSheet.Range("B" & (i + 14)).Font.Bold = True
-							ExcelWorkSheet.Range("B" & (i + 14)).Cells.HorizontalAlignment = -4108
+							ExcelWorkSheet.Range("B" & (i + 14)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 						End If
 						ExcelWorkSheet.Range("C" & (i + 14)).Value = dT.Rows(i)(2).ToString
 						ExcelWorkSheet.Range("C" & (i + 14)).BorderAround(, Excel.XlBorderWeight.xlThin)
 						ExcelWorkSheet.Range("C" & (i + 14)).WrapText = True
-						ExcelWorkSheet.Range("C" & (i + 14)).Cells.HorizontalAlignment = -4108
+						ExcelWorkSheet.Range("C" & (i + 14)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 						' D and F are written as raw values rather than strings, so they stay
 						' numeric for the unit-cost formula and the SUM.
 						ExcelWorkSheet.Range("D" & (i + 14)).Value = dT.Rows(i)(3)
 						ExcelWorkSheet.Range("D" & (i + 14)).BorderAround(, Excel.XlBorderWeight.xlThin)
-						ExcelWorkSheet.Range("D" & (i + 14)).Cells.HorizontalAlignment = -4108
+						ExcelWorkSheet.Range("D" & (i + 14)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 						ExcelWorkSheet.Range("F" & (i + 14)).Value = dT.Rows(i)(5)
 						ExcelWorkSheet.Range("F" & (i + 14)).BorderAround(, Excel.XlBorderWeight.xlThin)
-						ExcelWorkSheet.Range("F" & (i + 14)).Cells.HorizontalAlignment = -4108
+						ExcelWorkSheet.Range("F" & (i + 14)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 
 						' DBNull is checked first because it cannot be compared with 0. A negative
 						' amount colours the whole row A:F red.
@@ -228,7 +226,7 @@ Partial Public Class F_Convert
 							ExcelWorkSheet.Range("E" & (i + 14)).Formula = "=ROUND(F" & (i + 14) & "/D" & (i + 14) & ", 2)"
 						End If
 						ExcelWorkSheet.Range("E" & (i + 14)).BorderAround(, Excel.XlBorderWeight.xlThin)
-						ExcelWorkSheet.Range("E" & (i + 14)).Cells.HorizontalAlignment = -4108
+						ExcelWorkSheet.Range("E" & (i + 14)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 
 						' This checks only DBNull, not the empty string handled above, so an
 						' empty-string number gets the heading style but not a bold row.
@@ -239,12 +237,12 @@ Partial Public Class F_Convert
 							' the source. The cell is highlighted when the two differ, for example
 							' when Excel converted the value.
 							If dT.Rows(i)(3).ToString <> ExcelWorkSheet.Range("D" & (i + 14)).Value Then
-								ExcelWorkSheet.Range("D" & (i + 14)).Interior.Color = "65535"
+								ExcelWorkSheet.Range("D" & (i + 14)).Interior.Color = RGB(255, 255, 0)
 							End If
 						End If
 
 
-						ExcelWorkSheet.Range("A" & i + 14 & ":F" & i + 14).Cells.VerticalAlignment = -4108
+						ExcelWorkSheet.Range("A" & i + 14 & ":F" & i + 14).Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 						i += 1
 						tsProgress.Value = i
 					Loop
@@ -258,10 +256,10 @@ Partial Public Class F_Convert
 					ExcelWorkSheet.Range("B" & (i + 16)).Font.Bold = True
 					ExcelWorkSheet.Range("F" & (i + 14)).Formula = "=ROUND(SUM(F14:F" & (i + 13) & "), 0)"
 					ExcelWorkSheet.Range("F" & (i + 14)).Font.Bold = True
-					' Formula expects English syntax whatever the locale, so the decimal comma
-					' becomes a point. A subtotal of 100000 gives 14000 here and 114000 as the
+					' Formula expects English syntax whatever the locale, so the rate is written
+					' with a decimal point. A subtotal of 100000 gives 14000 here and 114000 as the
 					' grand total.
-					Dim Naidb = "0,14".Replace(" ", "").Replace(",", ".")
+					Dim Naidb = "0.14"
 					ExcelWorkSheet.Range("F" & (i + 15)).Formula = "=ROUND(F" & (i + 14) & "*" & Naidb & ", 0)"
 					ExcelWorkSheet.Range("F" & (i + 15)).Font.Bold = True
 					ExcelWorkSheet.Range("F" & (i + 16)).Formula = "=F" & (i + 14) & "+F" & (i + 15)
@@ -289,7 +287,7 @@ Partial Public Class F_Convert
 						ExcelWorkSheet.Range("A1:G" & (i + 16)).Font.Name = cmbFontExcel.Text
 					End If
 					ExcelWorkSheet.Range("A1:G" & (i + 16)).Font.Size = 11
-					ExcelWorkSheet.Range("A13:F" & (i + 16)).BorderAround2(1, 3)
+					ExcelWorkSheet.Range("A13:F" & (i + 16)).BorderAround2(Excel.XlLineStyle.xlContinuous, 3)
 					rtfReport.Text = FormatDateTime(Now, DateFormat.LongTime) &
 									 String.Format(" {0} успешно выгружено в Excel", tabResult.TabPages(a).Text) &
 									 vbNewLine & rtfReport.Text
@@ -309,13 +307,13 @@ Partial Public Class F_Convert
 				ExcelWorkSheet.PageSetup.BottomMargin = 17
 
 				ExcelWorkSheet.Range("A2").Value = "Сводная ведомость локальных смет"
-				ExcelWorkSheet.Range("A2:C2").Cells.HorizontalAlignment = -4108
+				ExcelWorkSheet.Range("A2:C2").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 				ExcelWorkSheet.Range("A2").Font.Bold = True
 				ExcelWorkSheet.Range("A2:C2").Merge()
 
 				' Lot holds the value from the last statement that got as far as reading it.
 				ExcelWorkSheet.Range("A3").Value = Lot
-				ExcelWorkSheet.Range("A3:C3").Cells.HorizontalAlignment = -4108
+				ExcelWorkSheet.Range("A3:C3").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 				ExcelWorkSheet.Range("A3").Font.Bold = True
 				ExcelWorkSheet.Range("A3:C3").Merge()
 				ExcelWorkSheet.Range("A3").WrapText = True
@@ -329,29 +327,29 @@ Partial Public Class F_Convert
 				ExcelWorkSheet.Range("A5").Value = "№ ведомости"
 				ExcelWorkSheet.Range("A5").Font.Bold = True
 				ExcelWorkSheet.Range("A5").BorderAround(, Excel.XlBorderWeight.xlThin)
-				ExcelWorkSheet.Range("A5").Cells.HorizontalAlignment = -4108
+				ExcelWorkSheet.Range("A5").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 				ExcelWorkSheet.Range("B5").Value = "Наименование ведомости"
 				ExcelWorkSheet.Range("B5").Font.Bold = True
 				ExcelWorkSheet.Range("B5").BorderAround(, Excel.XlBorderWeight.xlThin)
-				ExcelWorkSheet.Range("B5").Cells.HorizontalAlignment = -4108
+				ExcelWorkSheet.Range("B5").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 				ExcelWorkSheet.Range("C5").Value = "Общая стоимость (сом)"
 				ExcelWorkSheet.Range("C5").Font.Bold = True
 				ExcelWorkSheet.Range("C5").WrapText = True
 				ExcelWorkSheet.Range("C5").BorderAround(, Excel.XlBorderWeight.xlThin)
-				ExcelWorkSheet.Range("C5").Cells.HorizontalAlignment = -4108
+				ExcelWorkSheet.Range("C5").Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 
 				' Every grid row is written. Column C takes the formula stored for it during the
 				' statement loop.
 				For k = 0 To grdSvodka.Rows.Count - 1
 					ExcelWorkSheet.Range("A" & (k + 6)).Value = grdSvodka.Rows(k).Cells(0).Value
 					ExcelWorkSheet.Range("A" & (k + 6)).BorderAround(, Excel.XlBorderWeight.xlThin)
-					ExcelWorkSheet.Range("A" & (k + 6)).Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("A" & (k + 6)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("B" & (k + 6)).Value = grdSvodka.Rows(k).Cells(1).Value
 					ExcelWorkSheet.Range("B" & (k + 6)).BorderAround(, Excel.XlBorderWeight.xlThin)
 					ExcelWorkSheet.Range("B" & (k + 6)).WrapText = True
 					ExcelWorkSheet.Range("C" & (k + 6)).Formula = grdSvodka(colFormula.Index, k).Value
 					ExcelWorkSheet.Range("C" & (k + 6)).BorderAround(, Excel.XlBorderWeight.xlThin)
-					ExcelWorkSheet.Range("C" & (k + 6)).Cells.HorizontalAlignment = -4108
+					ExcelWorkSheet.Range("C" & (k + 6)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 					ExcelWorkSheet.Range("C" & (k + 6)).NumberFormat = "#,##0.00"
 					i = k + 1
 				Next
@@ -360,15 +358,15 @@ Partial Public Class F_Convert
 				ExcelWorkSheet.Range("A" & (i + 6)).Value = "Итого"
 				ExcelWorkSheet.Range("A" & (i + 6)).Font.Bold = True
 				ExcelWorkSheet.Range("A" & (i + 6)).BorderAround(, Excel.XlBorderWeight.xlThin)
-				ExcelWorkSheet.Range("A" & (i + 6)).Cells.HorizontalAlignment = -4108
-				ExcelWorkSheet.Range("A" & (i + 6)).Cells.VerticalAlignment = -4108
+				ExcelWorkSheet.Range("A" & (i + 6)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+				ExcelWorkSheet.Range("A" & (i + 6)).Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 				ExcelWorkSheet.Range("B" & (i + 6)).BorderAround(, Excel.XlBorderWeight.xlThin)
 				ExcelWorkSheet.Range("C" & (i + 6)).Formula = "=SUM(C6:C" & (i + 5) & ")"
 				ExcelWorkSheet.Range("C" & (i + 6)).NumberFormat = "#,##0.00"
 				ExcelWorkSheet.Range("C" & (i + 6)).Font.Bold = True
 				ExcelWorkSheet.Range("C" & (i + 6)).BorderAround(, Excel.XlBorderWeight.xlThin)
-				ExcelWorkSheet.Range("C" & (i + 6)).Cells.HorizontalAlignment = -4108
-				ExcelWorkSheet.Range("A" & (i + 6)).Cells.VerticalAlignment = -4108
+				ExcelWorkSheet.Range("C" & (i + 6)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+				ExcelWorkSheet.Range("A" & (i + 6)).Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
 				If cmbFontExcel.SelectedIndex = -1 Then
 					ExcelWorkSheet.Range("A1:C" & (i + 6)).Font.Name = "Times New Roman"
 				Else

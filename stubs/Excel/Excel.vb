@@ -12,6 +12,14 @@ Public Enum XlBordersIndex
     xlEdgeBottom = 9
 End Enum
 
+Public Enum XlHAlign
+    xlHAlignCenter = -4108
+End Enum
+
+Public Enum XlVAlign
+    xlVAlignCenter = -4108
+End Enum
+
 Public Enum XlLineStyle
     xlContinuous = 1
 End Enum
@@ -232,16 +240,16 @@ Public Class Range
         End Set
     End Property
 
-    ''' <summary>-4108 - xlCenter, остальное - выравнивание по умолчанию.</summary>
-    Public WriteOnly Property HorizontalAlignment As Integer
-        Set(value As Integer)
-            Style.Alignment.Horizontal = If(value = -4108, XLAlignmentHorizontalValues.Center, XLAlignmentHorizontalValues.General)
+    ''' <summary>xlHAlignCenter или xlVAlignCenter - по центру, остальное - выравнивание по умолчанию.</summary>
+    Public WriteOnly Property HorizontalAlignment As XlHAlign
+        Set(value As XlHAlign)
+            Style.Alignment.Horizontal = If(value = XlHAlign.xlHAlignCenter, XLAlignmentHorizontalValues.Center, XLAlignmentHorizontalValues.General)
         End Set
     End Property
 
-    Public WriteOnly Property VerticalAlignment As Integer
-        Set(value As Integer)
-            Style.Alignment.Vertical = If(value = -4108, XLAlignmentVerticalValues.Center, XLAlignmentVerticalValues.Bottom)
+    Public WriteOnly Property VerticalAlignment As XlVAlign
+        Set(value As XlVAlign)
+            Style.Alignment.Vertical = If(value = XlVAlign.xlVAlignCenter, XLAlignmentVerticalValues.Center, XLAlignmentVerticalValues.Bottom)
         End Set
     End Property
 
@@ -283,7 +291,7 @@ Public Class Range
     End Function
 
     ''' <summary>
-    ''' Цвет Excel: число BGR (как даёт RGB), в том числе строкой. Структуру System.Drawing.Color, как и
+    ''' Цвет Excel: число BGR (как даёт RGB). Структуру System.Drawing.Color, как и
     ''' COM, не принимает.
     ''' </summary>
     Friend Shared Function ToXLColor(value As Object) As XLColor
